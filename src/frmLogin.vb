@@ -151,4 +151,8 @@ Public Class frmLogin
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblVisitHomepage.LinkClicked
         Process.Start("https://www.nordavan.com/")
     End Sub
+
+    Private Sub btnExit_Click(sender As Object, e As EventArgs) Handles btnExit.Click
+        End
+    End Sub
 End Class

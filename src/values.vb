@@ -8,4 +8,15 @@ Module values
     Public PasswordOK As Boolean = False
     Public AccountOK As Boolean = False
 
+    ' The text at the address, or Nothing when the download fails.
+    Public Function LoadeSiteContent(url As String) As String
+        Try
+            Using client As New Net.WebClient()
+                Return client.DownloadString(url)
+            End Using
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+
 End Module
