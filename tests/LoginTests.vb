@@ -1,21 +1,23 @@
 Public Class LoginTests
 
-    Private Function LoginWindow() As BriviTec.frmLogin
+    ' A new login window, shown with these stored credentials and AutoStart off.
+    Private Function LoginWindow(Optional username As String = "", Optional password As String = "") As frmLogin
         My.Forms.frmLogin = Nothing
+        My.Forms.frmMain = Nothing
         values.username = Nothing
+        My.Settings.Username = username
+        My.Settings.Password = password
         My.Settings.AutoStart = False
         My.Settings.Save()
+        Using dialogs As New Dialogs()
+            My.Forms.frmLogin.Show()
+        End Using
         Return My.Forms.frmLogin
     End Function
 
     <Fact>
     Public Sub StartFillsInTheStoredCredentials()
-        My.Settings.Username = "stored@example.test"
-        My.Settings.Password = "stored-pw"
-        Dim login = LoginWindow()
-        Using dialogs As New Dialogs()
-            login.Show()
-        End Using
+        Dim login = LoginWindow("stored@example.test", "stored-pw")
         Assert.Equal("stored@example.test", login.txtUsername.Text)
         Assert.Equal("stored-pw", login.txtPassword.Text)
         Assert.Equal("stored@example.test", values.username)
@@ -23,9 +25,7 @@ Public Class LoginTests
 
     <Fact>
     Public Sub LoginWithAnEmptyFieldFetchesNothing()
-        My.Settings.Username = ""
         Dim login = LoginWindow()
-        login.Show()
         login.txtUsername.Text = "someone"
         Using dialogs As New Dialogs()
             login.btnLogin.PerformClick()
@@ -36,15 +36,51 @@ Public Class LoginTests
     End Sub
 
     <Fact>
-    Public Sub GetAnAccountWithPasswordsThatDifferAsksNothing()
-        My.Settings.Username = ""
+    Public Sub GetAnAccountChecksThePasswordsThenCreatesItOnce()
+        Dim email = Guid.NewGuid().ToString("N") & "@example.test"
         Dim login = LoginWindow()
-        login.Show()
-        Using dialogs As New Dialogs("new@example.test", "first", "second")
+        Using dialogs As New Dialogs(email, "first", "second")
             ClickLink(login.lblSignUp)
             Assert.Equal(4, dialogs.Texts.Count)
             Assert.StartsWith("Passwords don't match", dialogs.Texts(3))
         End Using
         Assert.Equal("", login.txtUsername.Text)
+        ' Nothing was asked for the mismatch, so the same email is still new.
+        Using dialogs As New Dialogs(email, "secret", "secret")
+            ClickLink(login.lblSignUp)
+            Assert.StartsWith("Account created successfuly.", dialogs.Texts(3))
+        End Using
+        Assert.Equal(email, login.txtUsername.Text)
+        Assert.Equal("secret", login.txtPassword.Text)
+        Using dialogs As New Dialogs(email, "other", "other")
+            ClickLink(login.lblSignUp)
+            Assert.Equal("Account with this email address already exists.", dialogs.Texts(3))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LoginRefusesUnknownUsersWrongPasswordsAndExpiredTrials()
+        Dim email = Guid.NewGuid().ToString("N") & "@example.test"
+        Call New Net.WebClient().DownloadString("https://app.accounts.example/WebHookSubscribe.aspx?email=" & email & "&p=right")
+        Dim login = LoginWindow()
+        login.txtUsername.Text = "unknown-" & email
+        login.txtPassword.Text = "right"
+        Using dialogs As New Dialogs()
+            login.btnLogin.PerformClick()
+            Assert.Equal({"Incorrect account username and/or password."}, dialogs.Texts)
+        End Using
+        login.txtUsername.Text = email
+        For Each password In {"wrong", "right"}
+            login.txtPassword.Text = password
+            Using dialogs As New Dialogs()
+                ' The purchase page's Process.Start throws under Mono, after the message.
+                Assert.Throws(Of ComponentModel.Win32Exception)(Sub() login.btnLogin.PerformClick())
+                Assert.Equal(password = "wrong", dialogs.Texts(0).StartsWith("Incorrect password."))
+                Assert.StartsWith("Your trial has expired.", dialogs.Texts.Last())
+            End Using
+            Assert.True(values.TrialExpired)
+        Next
+        Assert.False(My.Forms.frmMain.Visible)
+        Assert.Equal("", My.Settings.Username)
     End Sub
 End Class

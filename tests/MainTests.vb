@@ -53,4 +53,58 @@ Public Class MainTests
         Assert.Equal("", My.Settings.DisconnectPassword)
         Assert.Equal("Connect", main.btnConnectDNS.Text)
     End Sub
+
+    <Theory>
+    <InlineData(False, "dns.txt")>
+    <InlineData(True, "dns_server.txt")>
+    Public Sub ConnectPutsTheFilterFirstOnEachUpAdapter(trial As Boolean, file As String)
+        Dim address = IO.File.ReadAllText(Download(file)).Trim()
+        Dim main = MainWindow(trial)
+        My.Settings.DisconnectPassword = "master"
+        SetDnsLists()
+        Dim flushed = Flushes()
+        main.btnConnectDNS.PerformClick()
+        Assert.NotEmpty(UpAdapters())
+        Assert.All(DnsLists(), Sub(list) Assert.StartsWith(address & ",", list))
+        Assert.Equal(flushed + 1, Flushes())
+        Assert.Contains("Content blocking has been activated.", LogOf(main))
+        Assert.Equal("Reconnect", main.btnConnectDNS.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ConnectToADownloadThatIsNoAddressTouchesNoAdapter()
+        Dim file = Download("dns.txt"), published = IO.File.ReadAllText(file)
+        Dim main = MainWindow(False)
+        My.Settings.DisconnectPassword = "master"
+        SetDnsLists("127.0.0.9")
+        Dim flushed = Flushes()
+        IO.File.WriteAllText(file, "no address")
+        Try
+            main.btnConnectDNS.PerformClick()
+        Finally
+            IO.File.WriteAllText(file, published)
+        End Try
+        Assert.Contains("Invalid DNS server address.", LogOf(main))
+        Assert.All(DnsLists(), Sub(list) Assert.Equal("127.0.0.9", list))
+        Assert.Equal(flushed, Flushes())
+    End Sub
+
+    <Fact>
+    Public Sub DisconnectAsksTheMasterPasswordThenEachAdapter()
+        Dim main = MainWindow(False)
+        My.Settings.DisconnectPassword = "master"
+        SetDnsLists("127.0.0.9")
+        Dim flushed = Flushes()
+        Using dialogs As New Dialogs("wrong")
+            main.btnDisconnectDNS.PerformClick()
+            Assert.Equal("Invalid master password. Please try again.", dialogs.Texts(1))
+        End Using
+        Assert.All(DnsLists(), Sub(list) Assert.Equal("127.0.0.9", list))
+        Using dialogs As New Dialogs({"master"}.Concat(UpAdapters().Select(Function(adapter) "Yes")).ToArray())
+            main.btnDisconnectDNS.PerformClick()
+        End Using
+        Assert.All(DnsLists(), Sub(list) Assert.Equal("", list))
+        Assert.Equal(flushed + 1, Flushes())
+        Assert.All(UpAdapters(), Sub(adapter) Assert.Contains(adapter & " has been disconnected.", LogOf(main)))
+    End Sub
 End Class
