@@ -49,7 +49,7 @@ Public Class MainTests
             main.btnConnectDNS.PerformClick()
             Assert.StartsWith("You've entered an invalid confirmation master password", dialogs.Texts(2))
         End Using
-        Assert.Equal("Invalid master password process creation.", main.ListView1.Items(main.ListView1.Items.Count - 1).SubItems(1).Text)
+        Assert.Equal("Invalid master password process creation.", LogOf(main).Last())
         Assert.Equal("", My.Settings.DisconnectPassword)
         Assert.Equal("Connect", main.btnConnectDNS.Text)
     End Sub
