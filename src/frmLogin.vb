@@ -93,8 +93,13 @@ Public Class frmLogin
         Else
             Dim result As Byte()
             Dim webclient As New Net.WebClient()
-            result = webclient.DownloadData("https://app.accounts.example/WebHookSubscribe.aspx?email=" + email + "&p=" & FirstPassword)
-            Dim response_status As String = webclient.ResponseHeaders.Get("ADStatus")
+            Dim response_status As String = Nothing
+            Try
+                result = webclient.DownloadData("https://app.accounts.example/WebHookSubscribe.aspx?email=" + Uri.EscapeDataString(email) + "&p=" & Uri.EscapeDataString(FirstPassword))
+                response_status = webclient.ResponseHeaders.Get("ADStatus")
+            Catch ex As Exception
+                ' No answer from the server: the error message below is shown.
+            End Try
             If response_status = "OK" Then
                 MessageBox.Show("Account created successfuly." + Environment.NewLine + "Username: " + email + Environment.NewLine + "Password: " & FirstPassword, "NordaVan", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 txtUsername.Text = email

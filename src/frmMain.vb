@@ -82,7 +82,7 @@ Public Class frmMain
                     UpdateListView("Invalid master password process creation.")
                 Else
                     UpdateListView("Master password has been created.")
-                    My.Settings.DisconnectPassword = master_password
+                    My.Settings.DisconnectPassword = HashMasterPassword(master_password)
                     My.Settings.Save()
                     ConnectDNS()
                     btnConnectDNS.Text = "Reconnect"
@@ -139,9 +139,9 @@ Public Class frmMain
                     Dim myProcess As New Process
                     ' Index 1 puts the vendor server first in the adapter's DNS list.
                     Dim PsI As New ProcessStartInfo("netsh", "interface ip add dns name=""" & nic.Name.ToString & """ " & DNS & " 1")
+                    myProcess.StartInfo = PsI
                     myProcess.StartInfo.UseShellExecute = False
                     myProcess.StartInfo.RedirectStandardOutput = True
-                    myProcess.StartInfo = PsI
                     myProcess.Start()
                     myProcess.WaitForExit()
                     UpdateListView(nic.Name.ToString & " connected to NordaVan.")
@@ -164,6 +164,8 @@ Public Class frmMain
             myProcess.Start()
             myProcess.WaitForExit()
         Catch ex As Exception
+            MessageBox.Show(ex.ToString())
+            Exit Sub
         End Try
         ' Cached lookups made before the switch would otherwise keep resolving without the filter
         ' until they expire.
@@ -184,6 +186,18 @@ Public Class frmMain
         proc.WaitForExit()
     End Function
 
+    ''' <summary>
+    ''' The master password is stored only as "salt:hash" in Base64 (PBKDF2 with SHA-256). A new
+    ''' salt is made unless a stored value gives it, so the result equals that stored value only
+    ''' for the same password.
+    ''' </summary>
+    Private Function HashMasterPassword(master_password As String, Optional stored As String = "") As String
+        Dim salt = If(stored = "", New System.Security.Cryptography.Rfc2898DeriveBytes(master_password, 16).Salt, Convert.FromBase64String(stored.Split(":"c)(0)))
+        Using pbkdf2 As New System.Security.Cryptography.Rfc2898DeriveBytes(master_password, salt, 100000, System.Security.Cryptography.HashAlgorithmName.SHA256)
+            Return Convert.ToBase64String(salt) & ":" & Convert.ToBase64String(pbkdf2.GetBytes(32))
+        End Using
+    End Function
+
     Private Sub btnDisconnectDNS_Click(sender As Object, e As EventArgs) Handles btnDisconnectDNS.Click
         ListView1.Items.Clear()
         UpdateListView("Begin disconnection...")
@@ -194,7 +208,7 @@ Public Class frmMain
             Dim masterpasswq As String = "Please enter your master password in order to disconnect NordaVan from your computer:"
             Dim title = "NordaVan Master Password"
             Dim input_master_password = InputBox(masterpasswq, title)
-            If input_master_password = My.Settings.DisconnectPassword Then
+            If HashMasterPassword(input_master_password, My.Settings.DisconnectPassword) = My.Settings.DisconnectPassword Then
                 DisconnectDNS(False)
             Else
                 MessageBox.Show("Invalid master password. Please try again.")

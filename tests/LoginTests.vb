@@ -45,13 +45,26 @@ Public Class LoginTests
             Assert.StartsWith("Passwords don't match", dialogs.Texts(3))
         End Using
         Assert.Equal("", login.txtUsername.Text)
-        ' Nothing was asked for the mismatch, so the same email is still new.
-        Using dialogs As New Dialogs(email, "secret", "secret")
+        ' With the network down (a proxy that refuses) the server's error is shown instead of a crash.
+        Dim proxy = Net.WebRequest.DefaultWebProxy
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:1")
+        Try
+            Using dialogs As New Dialogs(email, "salt&pepper", "salt&pepper")
+                ClickLink(login.lblSignUp)
+                Assert.StartsWith("Error while creating the account.", dialogs.Texts(3))
+            End Using
+        Finally
+            Net.WebRequest.DefaultWebProxy = proxy
+        End Try
+        ' Nothing was asked for the mismatch or without a network, so the same email is still new.
+        Using dialogs As New Dialogs(email, "salt&pepper", "salt&pepper")
             ClickLink(login.lblSignUp)
             Assert.StartsWith("Account created successfuly.", dialogs.Texts(3))
         End Using
         Assert.Equal(email, login.txtUsername.Text)
-        Assert.Equal("secret", login.txtPassword.Text)
+        Assert.Equal("salt&pepper", login.txtPassword.Text)
+        ' The account holds the whole password, "&" included.
+        Assert.Equal("salt&pepper", values.LoadeSiteContent("https://app.accounts.example/ad_clients/" & email & ".cnf").Split({vbCrLf}, StringSplitOptions.None)(3))
         Using dialogs As New Dialogs(email, "other", "other")
             ClickLink(login.lblSignUp)
             Assert.Equal("Account with this email address already exists.", dialogs.Texts(3))

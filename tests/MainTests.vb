@@ -92,7 +92,11 @@ Public Class MainTests
     <Fact>
     Public Sub DisconnectAsksTheMasterPasswordThenEachAdapter()
         Dim main = MainWindow(False)
-        My.Settings.DisconnectPassword = "master"
+        Using dialogs As New Dialogs("master", "master")
+            main.btnConnectDNS.PerformClick()
+        End Using
+        ' The settings file keeps no trace of the master password itself.
+        Assert.DoesNotContain("master", My.Settings.DisconnectPassword)
         SetDnsLists("127.0.0.9")
         Dim flushed = Flushes()
         Using dialogs As New Dialogs("wrong")
