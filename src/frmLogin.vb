@@ -1,7 +1,7 @@
 Imports System.Security.Principal
 
 Public Class frmLogin
-    Private Sub btnConnectDNS_Click(sender As Object, e As EventArgs) Handles btnLogin.Click
+    Private Sub btnLogin_Click(sender As Object, e As EventArgs) Handles btnLogin.Click
         Call StartLogin()
     End Sub
     Sub StartLogin()
@@ -71,7 +71,7 @@ Public Class frmLogin
 
     End Sub
 
-    Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblForgotPassword.LinkClicked
+    Private Sub lblForgotPassword_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblForgotPassword.LinkClicked
         Process.Start("https://www.nordavan.com/contact/")
     End Sub
 
@@ -153,7 +153,7 @@ Public Class frmLogin
 
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblVisitHomepage.LinkClicked
+    Private Sub lblVisitHomepage_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblVisitHomepage.LinkClicked
         Process.Start("https://www.nordavan.com/")
     End Sub
 

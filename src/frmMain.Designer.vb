@@ -44,7 +44,7 @@ Partial Class frmMain
         Me.trayRightClick = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.OpenAD = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitAD = New System.Windows.Forms.ToolStripMenuItem()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.btnSettings = New System.Windows.Forms.Button()
         Me.tmrTrialLimit = New System.Windows.Forms.Timer(Me.components)
         Me.pbLogo = New System.Windows.Forms.PictureBox()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
@@ -236,14 +236,14 @@ Partial Class frmMain
         Me.ExitAD.Size = New System.Drawing.Size(182, 22)
         Me.ExitAD.Text = "Exit Nordavan"
         '
-        'Button1
+        'btnSettings
         '
-        Me.Button1.Location = New System.Drawing.Point(281, 424)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(109, 28)
-        Me.Button1.TabIndex = 11
-        Me.Button1.Text = "Settings"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnSettings.Location = New System.Drawing.Point(281, 424)
+        Me.btnSettings.Name = "btnSettings"
+        Me.btnSettings.Size = New System.Drawing.Size(109, 28)
+        Me.btnSettings.TabIndex = 11
+        Me.btnSettings.Text = "Settings"
+        Me.btnSettings.UseVisualStyleBackColor = True
         '
         'tmrTrialLimit
         '
@@ -283,7 +283,7 @@ Partial Class frmMain
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(400, 479)
         Me.Controls.Add(Me.btnLogOut)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnSettings)
         Me.Controls.Add(Me.lblSupport)
         Me.Controls.Add(Me.pbLogo)
         Me.Controls.Add(Me.StatusStrip1)
@@ -328,7 +328,7 @@ Partial Class frmMain
     Friend WithEvents btnConnectDNS As Button
     Friend WithEvents txtAccount As TextBox
     Friend WithEvents btnDisconnectDNS As Button
-    Friend WithEvents Button1 As Button
+    Friend WithEvents btnSettings As Button
     Friend WithEvents lblInfo1 As Label
     Friend WithEvents tmrTrialLimit As Timer
     Friend WithEvents ToolTip1 As ToolTip

@@ -5,7 +5,7 @@ Imports Microsoft.Win32
 Public Class frmMain
     Private SupportURL As String = "https://www.filter-vendor.example/stop-porn/best-porn-blocker/vpn-instructions/"
     Private AppVersion As String = "2.1 |"
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If values.IsItTrial Then
             checkAutostart.Checked = False
             checkAutostart.Enabled = False
@@ -30,10 +30,10 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblSupport.LinkClicked
+    Private Sub lblSupport_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblSupport.LinkClicked
         Process.Start(SupportURL)
     End Sub
-    Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblNetworkAdapters.LinkClicked
+    Private Sub lblNetworkAdapters_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblNetworkAdapters.LinkClicked
         Process.Start("NCPA.cpl")
     End Sub
 
@@ -272,7 +272,7 @@ Public Class frmMain
         mainTrayIcon.ShowBalloonTip(2)
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub btnSettings_Click(sender As Object, e As EventArgs) Handles btnSettings.Click
         frmOptions.Show()
     End Sub
 
@@ -295,7 +295,7 @@ Public Class frmMain
     ''' This timer is enabled at design time with a 1000 ms interval, so the login form is hidden
     ''' once a second for as long as this form lives.
     ''' </summary>
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles tmrCleanup.Tick
+    Private Sub tmrCleanup_Tick(sender As Object, e As EventArgs) Handles tmrCleanup.Tick
         frmLogin.Hide()
     End Sub
 

@@ -37,7 +37,7 @@ Public Class MainTests
     <Fact>
     Public Sub SettingsButtonShowsTheOptions()
         Dim main = MainWindow(False)
-        main.Button1.PerformClick()
+        main.btnSettings.PerformClick()
         Assert.True(My.Forms.frmOptions.Visible)
         Assert.Equal("Settings", My.Forms.frmOptions.Text)
     End Sub
