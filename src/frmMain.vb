@@ -69,12 +69,11 @@ Public Class frmMain
             ' The first connect creates the master password; filtering starts only once one has
             ' been saved.
             If My.Settings.DisconnectPassword = "" Then
-                Dim masterpasswq As String = "Please enter a master password that you can later use to disable the NordaVan Blocker service:"
+                Dim master_password_prompt As String = "Please enter a master password that you can later use to disable the NordaVan Blocker service:"
                 Dim title = "NordaVan Master Password"
-                Dim master_password = InputBox(masterpasswq, title)
-                Dim reenter_masterpasswq As String = "Please confirm your master password:"
-                Dim title2 = "NordaVan Master Password"
-                Dim reenter_master_password = InputBox(reenter_masterpasswq, title2)
+                Dim master_password = InputBox(master_password_prompt, title)
+                Dim reenter_master_password_prompt As String = "Please confirm your master password:"
+                Dim reenter_master_password = InputBox(reenter_master_password_prompt, title)
                 ' Both entries must match and neither may be empty; otherwise nothing is connected
                 ' and the setting stays empty, so the next click asks again.
                 If master_password <> reenter_master_password Or master_password = "" Or reenter_master_password = "" Then
@@ -121,17 +120,17 @@ Public Class frmMain
         DNS = dnsAddress.ToString()
         Try
 
-            Dim flushdns As New Process
+            Dim cleardns As New Process
             ' An empty search order clears DNS on every IP-enabled adapter, so the vendor server
             ' added next is the only entry.
-            Dim flushdns_str As New ProcessStartInfo("wmic", "nicconfig where (IPEnabled=TRUE) call SetDNSServerSearchOrder ()")
-            flushdns.StartInfo = flushdns_str
-            flushdns.StartInfo.UseShellExecute = False
-            flushdns.StartInfo.RedirectStandardOutput = True
-            flushdns.Start()
+            Dim cleardns_info As New ProcessStartInfo("wmic", "nicconfig where (IPEnabled=TRUE) call SetDNSServerSearchOrder ()")
+            cleardns.StartInfo = cleardns_info
+            cleardns.StartInfo.UseShellExecute = False
+            cleardns.StartInfo.RedirectStandardOutput = True
+            cleardns.Start()
             ' The clear must finish before the adds start, or it could wipe the entries added
             ' below.
-            flushdns.WaitForExit()
+            cleardns.WaitForExit()
             UpdateListView("Cleared previous DNS servers.")
 
             For Each nic As NetworkInterface In NetworkInterface.GetAllNetworkInterfaces
@@ -205,9 +204,9 @@ Public Class frmMain
         ' An empty stored password means none was ever created, so disconnecting needs no
         ' password.
         If My.Settings.DisconnectPassword <> "" Then
-            Dim masterpasswq As String = "Please enter your master password in order to disconnect NordaVan from your computer:"
+            Dim master_password_prompt As String = "Please enter your master password in order to disconnect NordaVan from your computer:"
             Dim title = "NordaVan Master Password"
-            Dim input_master_password = InputBox(masterpasswq, title)
+            Dim input_master_password = InputBox(master_password_prompt, title)
             If HashMasterPassword(input_master_password, My.Settings.DisconnectPassword) = My.Settings.DisconnectPassword Then
                 DisconnectDNS(False)
             Else
