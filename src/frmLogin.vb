@@ -77,12 +77,12 @@ Public Class frmLogin
 
     Private Sub lblSignUp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblSignUp.LinkClicked
 
-        Dim Message As Object = "Please enter your email address (used to confirm the account):"
-        Dim Message2 As Object = "Please enter a password for your account:"
+        Dim Message As String = "Please enter your email address (used to confirm the account):"
+        Dim Message2 As String = "Please enter a password for your account:"
         Dim Message3 As String = "Please confirm your password:"
-        Dim TitleVar As Object = "NordaVan"
+        Dim TitleVar As String = "NordaVan"
 
-        Dim FirstPassword As Object, SecondPassword As Object
+        Dim FirstPassword As String, SecondPassword As String
 
         email = InputBox(Message, TitleVar)
         FirstPassword = InputBox(Message2, TitleVar)
@@ -91,11 +91,10 @@ Public Class frmLogin
         If FirstPassword <> SecondPassword Or FirstPassword = "" Or SecondPassword = "" Or email = "" Then
             MessageBox.Show("Passwords don't match or you've entered an invalid email/password. Please try again.", "NordaVan", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
-            Dim result As Byte()
             Dim webclient As New Net.WebClient()
             Dim response_status As String = Nothing
             Try
-                result = webclient.DownloadData("https://app.accounts.example/WebHookSubscribe.aspx?email=" + Uri.EscapeDataString(email) + "&p=" & Uri.EscapeDataString(FirstPassword))
+                webclient.DownloadData("https://app.accounts.example/WebHookSubscribe.aspx?email=" + Uri.EscapeDataString(email) + "&p=" & Uri.EscapeDataString(FirstPassword))
                 response_status = webclient.ResponseHeaders.Get("ADStatus")
             Catch ex As Exception
                 ' No answer from the server: the error message below is shown.

@@ -137,13 +137,13 @@ Public Class frmMain
                 If nic.OperationalStatus = OperationalStatus.Up Then
                     Dim myProcess As New Process
                     ' Index 1 puts the vendor server first in the adapter's DNS list.
-                    Dim PsI As New ProcessStartInfo("netsh", "interface ip add dns name=""" & nic.Name.ToString & """ " & DNS & " 1")
+                    Dim PsI As New ProcessStartInfo("netsh", "interface ip add dns name=""" & nic.Name & """ " & DNS & " 1")
                     myProcess.StartInfo = PsI
                     myProcess.StartInfo.UseShellExecute = False
                     myProcess.StartInfo.RedirectStandardOutput = True
                     myProcess.Start()
                     myProcess.WaitForExit()
-                    UpdateListView(nic.Name.ToString & " connected to NordaVan.")
+                    UpdateListView(nic.Name & " connected to NordaVan.")
                 End If
             Next
         Catch ex As Exception
@@ -175,7 +175,7 @@ Public Class frmMain
     End Sub
 
 
-    Public Function FlushDnsCache()
+    Public Sub FlushDnsCache()
         Dim proc As New Process
         proc.StartInfo.FileName = "ipconfig"
         proc.StartInfo.Arguments = "/flushdns "
@@ -183,7 +183,7 @@ Public Class frmMain
         proc.StartInfo.RedirectStandardOutput = True
         proc.Start()
         proc.WaitForExit()
-    End Function
+    End Sub
 
     ''' <summary>
     ''' The master password is stored only as "salt:hash" in Base64 (PBKDF2 with SHA-256). A new
@@ -231,25 +231,25 @@ Public Class frmMain
                         Select Case res
                             Case MsgBoxResult.Yes
                                 Dim myProcess As New Process
-                                Dim PsI As New ProcessStartInfo("netsh", "dnsclient delete dnsserver """ & nic.Name.ToString & """ all")
+                                Dim PsI As New ProcessStartInfo("netsh", "dnsclient delete dnsserver """ & nic.Name & """ all")
                                 myProcess.StartInfo = PsI
                                 myProcess.StartInfo.UseShellExecute = False
                                 myProcess.StartInfo.RedirectStandardOutput = True
                                 myProcess.Start()
                                 myProcess.WaitForExit()
-                                UpdateListView(nic.Name.ToString & " has been disconnected.")
+                                UpdateListView(nic.Name & " has been disconnected.")
                             Case MsgBoxResult.No
                         End Select
                     Else
-                        If nic.Name.ToString = "Ethernet" Or nic.Name.ToString = "Local Area Connection" Or nic.Name.ToString = "Wi-Fi" Or nic.Name.ToString = "Ethernet0" Then
+                        If nic.Name = "Ethernet" Or nic.Name = "Local Area Connection" Or nic.Name = "Wi-Fi" Or nic.Name = "Ethernet0" Then
                             Dim myProcess As New Process
-                            Dim PsI As New ProcessStartInfo("netsh", "dnsclient delete dnsserver """ & nic.Name.ToString & """ all")
+                            Dim PsI As New ProcessStartInfo("netsh", "dnsclient delete dnsserver """ & nic.Name & """ all")
                             myProcess.StartInfo = PsI
                             myProcess.StartInfo.UseShellExecute = False
                             myProcess.StartInfo.RedirectStandardOutput = True
                             myProcess.Start()
                             myProcess.WaitForExit()
-                            UpdateListView(nic.Name.ToString & " has been disconnected.")
+                            UpdateListView(nic.Name & " has been disconnected.")
                         End If
                     End If
                 End If
