@@ -77,16 +77,16 @@ Public Class frmLogin
 
     Private Sub lblSignUp_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblSignUp.LinkClicked
 
-        Dim Message As String = "Please enter your email address (used to confirm the account):"
-        Dim Message2 As String = "Please enter a password for your account:"
-        Dim Message3 As String = "Please confirm your password:"
-        Dim TitleVar As String = "NordaVan"
+        Dim EmailPrompt As String = "Please enter your email address (used to confirm the account):"
+        Dim PasswordPrompt As String = "Please enter a password for your account:"
+        Dim ConfirmPrompt As String = "Please confirm your password:"
+        Dim Title As String = "NordaVan"
 
         Dim FirstPassword As String, SecondPassword As String
 
-        email = InputBox(Message, TitleVar)
-        FirstPassword = InputBox(Message2, TitleVar)
-        SecondPassword = InputBox(Message3, TitleVar)
+        email = InputBox(EmailPrompt, Title)
+        FirstPassword = InputBox(PasswordPrompt, Title)
+        SecondPassword = InputBox(ConfirmPrompt, Title)
 
         If FirstPassword <> SecondPassword Or FirstPassword = "" Or SecondPassword = "" Or email = "" Then
             MessageBox.Show("Passwords don't match or you've entered an invalid email/password. Please try again.", "NordaVan", MessageBoxButtons.OK, MessageBoxIcon.Information)
