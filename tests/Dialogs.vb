@@ -1,6 +1,6 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' Answers the modal dialogs that a job opens on the test's own thread. Each tick the open
+' Answers the modal dialogs that a click opens on the test's own thread. Each tick the open
 ' message box or input box gets the next answer: the text to type into an input box, or the
 ' button to click in a message box ("OK" once the answers run out). Texts holds what each showed.
 Public Class Dialogs
